@@ -498,6 +498,11 @@ Public Class Form1
                     MsgBox("檔案格式錯誤" & irep.ToString)
                 End If
                 LASTLine = FileContent
+                ' The name length is taken from the line just processed, before the next line is
+                ' read, so the flush at end of file uses the last line's own length. Mid stops at
+                ' the end of the string, so a count a little past the end still yields the whole
+                ' name.
+                iBanNmLine = LASTLine.Length - 35
                 FileContent = MODreader.ReadLine
                 ' At end of file the pending company is flushed here, because no later line will
                 ' trigger the tax-ID-change branch.
@@ -527,10 +532,6 @@ Public Class Form1
                     ListBox1.Items.Add(FieldContent)
                     iPrepare = False
                     InvoiceSum()
-                Else
-                    ' The name length is taken from the line just processed. Mid stops at the end
-                    ' of the string, so a count a little past the end still yields the whole name.
-                    iBanNmLine = LASTLine.Length - 35
                 End If
                 irep += 1
                 TextBoxInvTotal.Text = ListBox1.Items.Count.ToString
