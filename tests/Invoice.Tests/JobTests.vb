@@ -5,8 +5,8 @@ Public Class JobTests
     Const Acme = "12345678 111111111    5    3    0    0    0    0    0    0 ACME"
     Const Beta = "87654321 222222222    7    0    0    0    0    0    0    0 BETA CO"
 
-    Private Shared Function WithTwoRows() As Form1
-        Dim form = Ready(True)
+    Private Shared Function WithTwoRows(Optional form As Form1 = Nothing) As Form1
+        form = If(form, Ready(True))
         AddRow(form, "12345678", "111111111", {5, 3, 0, 0, 0, 0, 0, 0}, "ACME")
         AddRow(form, "87654321", "222222222", {7, 0, 0, 0, 0, 0, 0, 0}, "BETA CO")
         Return form
@@ -152,8 +152,7 @@ Public Class JobTests
             Dim path = TempFile()
             Dim save = Sub() form.Button3.PerformClick()
             Assert.Equal({"請輸入資料"}, Run(save))
-            AddRow(form, "12345678", "111111111", {5, 3, 0, 0, 0, 0, 0, 0}, "ACME")
-            AddRow(form, "87654321", "222222222", {7, 0, 0, 0, 0, 0, 0, 0}, "BETA CO")
+            WithTwoRows(form)
             Assert.Equal({"輸出：產生Text檔案，共2 筆"}, Run(save, Fill(path, "Save")))
             Assert.Equal({"123456782000050611223344;111111111;ACME", "123456782100030611223344;111111111;ACME",
                           "876543212000070611223344;222222222;BETA CO"}, IO.File.ReadAllLines(path))
@@ -190,8 +189,7 @@ Public Class JobTests
         Using form = Ready(True)
             Dim print = Sub() form.ButtonPrint.PerformClick()
             Assert.Equal({"請輸入資料"}, Run(print))
-            AddRow(form, "12345678", "111111111", {5, 3, 0, 0, 0, 0, 0, 0}, "ACME")
-            AddRow(form, "87654321", "222222222", {7, 0, 0, 0, 0, 0, 0, 0}, "BETA CO")
+            WithTwoRows(form)
             Dim pages = Printed(form, Sub() Assert.Equal({"提示：可選擇[印表機]直接列印，或選擇[Print to PDF]列印到檔案，儲存成PDF檔案"}, Run(print, Press("OK"), Press("OK"))))
             Dim page = Assert.Single(pages)
             Assert.Contains("12345678 111111111    5    3    0    0    0    0    0    0 ACME", page)
