@@ -72,10 +72,9 @@ Public Class Form1
         sx = ListBox1.SelectedIndex
 
         If sx >= 0 Then
-            ' The amounts subtracted come from the edit boxes, which ListBox1_SelectedIndexChanged
-            ' filled from the selected row. The totals stay right only if those boxes still show
-            ' that row.
-            GetNowTextBoxiInv()
+            ' The amounts subtracted come from the selected row itself, not from the edit boxes,
+            ' which may have been cleared or edited since the row was selected.
+            GetInvoice(ListBox1.Items(sx))
             InvoiceDelSum()
             ListBox1.Items.RemoveAt(sx)
             If ListBox1.Items.Count > 0 Then

@@ -133,6 +133,15 @@ Public Class JobTests
             Assert.Equal({Beta}, form.ListBox1.Items.Cast(Of String))
             Assert.Equal({"7", "0", "0", "0", "0", "0", "0", "0"}, Totals(form))
             Assert.Equal("1", form.TextBoxInvTotal.Text)
+            ' A row added while Beta stays selected clears the boxes; deleting Beta still takes its own amounts off.
+            Assert.Empty(Run(Sub()
+                                 form.TextBoxBAN.Text = "11111111"
+                                 Enter(form.TextBoxBAN)
+                                 form.TextBoxInv20.Text = "2"
+                                 Enter(form.TextBoxBAN_NM)
+                             End Sub))
+            form.ButtonDel.PerformClick()
+            Assert.Equal({"2", "0", "0", "0", "0", "0", "0", "0"}, Totals(form))
         End Using
     End Sub
 
