@@ -755,6 +755,8 @@ Public Class Form1
             sMatter = sMatter & Environment.NewLine
             i = i + 1
         Next
+        ' Each call draws the whole list, so no further page follows.
+        e.HasMorePages = False
 
 
         sMatter = sMatter & "======================================================================================" & Environment.NewLine

@@ -56,4 +56,19 @@ Public Class RuleTests
             Assert.Equal("            營業人數：21", lines(lines.Length - 2))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StampPreviewOfOneRowEndsAfterOnePage()
+        Using form = Ready(True)
+            AddRow(form, "12345678", "111111111", {5, 0, 0, 0, 0, 0, 0, 0}, "ACME")
+            Dim pages = 0
+            form.PrintDocument2.PrintController = New Drawing.Printing.PreviewPrintController()
+            AddHandler form.PrintDocument2.PrintPage, Sub(sender, e)
+                                                          pages += 1
+                                                          If pages = 3 Then e.HasMorePages = False
+                                                      End Sub
+            form.PrintDocument2.Print()
+            Assert.Equal(1, pages)
+        End Using
+    End Sub
 End Class
