@@ -45,7 +45,6 @@ Public Class Form1
     ''' offsets on import.
     ''' </summary>
     Private AGT_CD_SIZE As Integer = 10 'default = 10 parameter
-    Dim pnt As System.Reflection.Pointer
 
 
     Private Sub ButtonIns_Click(sender As Object, e As EventArgs) Handles ButtonIns.Click
@@ -384,16 +383,12 @@ Public Class Form1
     End Sub
 
     Private Sub ButtonRead_Click(sender As Object, e As EventArgs) Handles ButtonRead.Click
-        Dim FileLine As String, FileContent As String
+        Dim FileContent As String
         Dim FieldContent As String
         Dim sBAN, sLOSN, sAGT_CD, sINVO_YM As String
         Dim iBAN As Integer
-        Dim sINV20, sINV21, sINV30, sINV31, sINV40, sINV23, sINV60, sINV61 As String
-        Dim ix As Integer
-        Dim iCurBan, iNxtBan As String
-        Dim ilen As Integer
+        Dim sINV20 As String
         Dim iPrepare As Boolean = False
-        Dim sBanNm As String
         Dim LASTLine As String
         Dim irep As Integer
         Dim iBanNmLine As Integer = 0
@@ -615,10 +610,8 @@ Public Class Form1
         Dim i As Integer
         Dim sLine As String
         Dim MODwriter As New System.IO.StreamWriter(File_Path)
-        Dim ss1 As String
         Dim sINVO_YM As String = TextBoxINVO_YM.Text
         Dim sFCLine As String
-        Dim sBanNm As String
 
         ' LSet pads or cuts the agent code to exactly AGT_CD_SIZE characters, so the fields after
         ' it stay at fixed offsets.
@@ -709,13 +702,9 @@ Public Class Form1
 
     Private Sub PrintDocument2_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
         Dim printFont As Font = New Font("標楷體", 10, FontStyle.Regular)
-        Dim myFontDialog As New FontDialog
-        Dim SizeF As New Size(e.MarginBounds.Width, e.MarginBounds.Height - printFont.GetHeight(e.Graphics))
         Dim myStringFormat As New StringFormat
         myStringFormat.Trimming = StringTrimming.Word
-        Dim sHeader As String
         Dim sMatter As String
-        sHeader = "統一發票數量清單"
         sMatter = "列印日期：" & Format(Now(), "Short Date") & Strings.Space(10) & "大量預購"
         sMatter = sMatter & TextBoxINVO_YM.Text & "期   請蓋營業人統一發票專用章及負責人章 "
         sMatter = sMatter & vbNewLine & "購買人代號：" & LSet(TextBoxAGT_CD.Text, AGT_CD_SIZE)
@@ -724,7 +713,6 @@ Public Class Form1
         sMatter = sMatter & Environment.NewLine
         sMatter = sMatter & "下列營業人印鑑及請購數量經本人確認無誤，如有虛偽不實或不法情事，願負一切法律責任" & Environment.NewLine
         sMatter = sMatter & "======================================================================================" & Environment.NewLine
-        Dim sINVO_YM As String = TextBoxAGT_CD.Text
 
         Dim i As Integer = 0
         Dim sStrOne As String
@@ -793,8 +781,6 @@ Public Class Form1
 
     Private Sub PrintDocument3_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument3.PrintPage
         Dim printFont As Font = New Font("標楷體", 9, FontStyle.Regular)
-        Dim myFontDialog As New FontDialog
-        Dim SizeF As New Size(e.MarginBounds.Width, e.MarginBounds.Height - printFont.GetHeight(e.Graphics))
         Dim myStringFormat As New StringFormat
         Dim line As Integer = 0
         Dim ch As Integer = 0
@@ -914,7 +900,6 @@ Public Class Form1
     End Sub
 
     Private Sub TextBoxINVO_YM_Leave(sender As Object, e As EventArgs) Handles TextBoxINVO_YM.Leave
-        Dim i As Integer
         If TextBoxINVO_YM.Text = "" Then
             MsgBox("格式錯誤，請輸入二位數期別 例：02,04~12")
             TextBoxINVO_YM.Focus()
@@ -932,7 +917,6 @@ Public Class Form1
 
     Private Sub ButtonPrint_Click(sender As Object, e As EventArgs) Handles ButtonPrint.Click
         If ListBox1.Items.Count > 0 Then
-            Dim Start As System.Decimal
             MsgBox("提示：可選擇[印表機]直接列印，或選擇[Print to PDF]列印到檔案，儲存成PDF檔案")
 
             PrintDocument1.DefaultPageSettings.Margins.Top = 2
@@ -954,14 +938,11 @@ Public Class Form1
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim printFont As Font = New Font("標楷體", 10, FontStyle.Regular)
-        Dim myFontDialog As New FontDialog
-        Dim SizeF As New Size(e.MarginBounds.Width, e.MarginBounds.Height - printFont.GetHeight(e.Graphics))
         Dim myStringFormat As New StringFormat
         Dim line As Integer = 0
         Dim ch As Integer = 0
         Dim ss As String
 
-        Dim HeaderRect As New RectangleF(e.MarginBounds.Left, e.MarginBounds.Top, e.MarginBounds.Width, e.MarginBounds.Height)
         Dim PrtRect As New RectangleF(e.MarginBounds.Left, e.MarginBounds.Top + 60, e.MarginBounds.Width, e.MarginBounds.Height)
 
         Dim mySizeF As New SizeF(e.MarginBounds.Width, e.MarginBounds.Height - printFont.GetHeight(e.Graphics))
@@ -1184,15 +1165,11 @@ Public Class Form1
 
     Private Function PrepareToPrintStamp()
 
-        Dim sHeader As String
         Dim sLine As String
-        Dim sQty As String = ""
         '分兩欄列印 
         '以下為總計
-        sHeader = "統一發票數量清單"
         sLine = ""
 
-        Dim iEndof As Integer
         Dim iLine As Integer = ListBox1.Items.Count
         Dim sBAN As String
         Dim sBAN2 As String
@@ -1208,7 +1185,6 @@ Public Class Form1
         sLine = sLine + Strings.Space(20) + "申請人簽名："
         sLine = sLine & Environment.NewLine
         sLine = sLine & "下列營業人印鑑及請購數量經本人確認無誤，如有虛偽不實或不法情事，願負一切法律責任" & Environment.NewLine
-        iEndof = 0
         ' Companies are printed two per block. With an odd count, the last block holds one company
         ' and its second column is left off.
         For i = 0 To iLine - 1 Step +2
@@ -1272,11 +1248,8 @@ Public Class Form1
     End Function
 
     Private Function PrepareToPrintList()
-        Dim iEndof As Integer = 0
         Dim sHeader As String
         Dim sLine As String
-        Dim sQty As String = ""
-        Dim sAGT_CD As String
         '以下為總計
         sHeader = "統一發票數量清單"
         sLine = "列印日期：" & Format(Now(), "Short Date") & Strings.Space(10) & "大量預購"
@@ -1293,7 +1266,6 @@ Public Class Form1
         sLine = sLine & "======== ========= ==== ==== ==== ==== ==== ==== ==== ==== ==========================="
 
         sLine = sLine + Environment.NewLine
-        sAGT_CD = TextBoxAGT_CD.Text
         For Each oneit In ListBox1.Items
             Dim Str As String
             Str = oneit.ToString()
