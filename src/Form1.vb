@@ -50,7 +50,7 @@ Public Class Form1
     Private Sub ButtonIns_Click(sender As Object, e As EventArgs) Handles ButtonIns.Click
         '快速輸入憑證介面
         ClearEdit()
-        TextBoxBAN.Enabled() = True
+        TextBoxBAN.Enabled = True
         TextBoxLOSN.Enabled = False
         TextBoxInv20.Enabled = False
         TextBoxInv21.Enabled = False
@@ -86,7 +86,7 @@ Public Class Form1
                     ListBox1.SelectedIndex = sx
                 End If
             End If
-            TextBoxBAN.Enabled() = True
+            TextBoxBAN.Enabled = True
             TextBoxLOSN.Enabled = False
             TextBoxInv20.Enabled = False
             TextBoxInv21.Enabled = False
@@ -202,8 +202,8 @@ Public Class Form1
                 Else
                     ' The quantity fields open only after a tax ID is accepted, and the period
                     ' field is locked while rows are being entered.
-                    TextBoxBAN.Enabled() = False
-                    TextBoxINVO_YM.Enabled() = False
+                    TextBoxBAN.Enabled = False
+                    TextBoxINVO_YM.Enabled = False
                     TextBoxLOSN.Enabled = True
                     TextBoxInv20.Enabled = True
                     TextBoxInv21.Enabled = True
@@ -368,7 +368,7 @@ Public Class Form1
             MsgBox("購買人代號欄位大小錯誤,您目前選擇的是" + AGT_CD_SIZE.ToString + "位")
             TextBoxAGT_CD.Focus()
         Else
-            TextBoxAGT_CD.Enabled() = False
+            TextBoxAGT_CD.Enabled = False
             ' AGT_CD_SIZE sets offsets for both saving and importing, so the size toggle is locked
             ' once a valid agent code is accepted.
             CheckBox8.Enabled = False
@@ -376,7 +376,7 @@ Public Class Form1
                 MsgBox("2格式錯誤，請輸入二位數期別 例：02,04~12")
                 TextBoxINVO_YM.Focus()
             Else
-                TextBoxBAN.Enabled() = True
+                TextBoxBAN.Enabled = True
                 TextBoxBAN.Focus()
             End If
         End If
@@ -556,7 +556,7 @@ Public Class Form1
         TextBoxBAN_NM.Text = BAN_NM
         TextBoxLOSN.Focus()
         TextBox1.Text = ListBox1.SelectedIndex.ToString
-        TextBoxBAN.Enabled() = True
+        TextBoxBAN.Enabled = True
         TextBoxBAN.Focus()
     End Sub
 
