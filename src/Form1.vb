@@ -119,7 +119,7 @@ Public Class Form1
         End If
         ' FindString matches the start of a row, case-insensitively. Rows begin with the tax ID,
         ' so this finds the first row whose tax ID starts with the typed text.
-        ix = ListBox1.FindString(myValue.ToString)
+        ix = ListBox1.FindString(myValue)
         If ix >= 0 Then ListBox1.SelectedIndex = ix
     End Sub
 
@@ -593,15 +593,13 @@ Public Class Form1
     End Sub
 
     Sub myReadLine()
-        Dim Str As String
         Dim oneit As String
 
         ' The totals are zeroed before every row is summed again. Without this, each call would
         ' add the whole list on top of the previous totals.
         ClearAlliINV()
         For Each oneit In ListBox1.Items
-            Str = oneit.ToString()
-            GetInvoice(Str)
+            GetInvoice(oneit)
             InvoiceSum()
         Next
     End Sub
@@ -617,8 +615,7 @@ Public Class Form1
         ' it stay at fixed offsets.
         AGT_CD = LSet(TextBoxAGT_CD.Text, AGT_CD_SIZE)
         For Each oneit In ListBox1.Items
-            Dim sStrOne = oneit
-            GetInvoice(sStrOne.ToString)
+            GetInvoice(oneit.ToString)
             ' Each output line is the tax ID (8), type code (2), quantity (4 digits), period,
             ' agent code padded to AGT_CD_SIZE, then ";" registration number ";" name. This is
             ' exactly what ButtonRead reads back by position.
@@ -715,10 +712,8 @@ Public Class Form1
         sMatter = sMatter & "======================================================================================" & Environment.NewLine
 
         Dim i As Integer = 0
-        Dim sStrOne As String
         For Each DataLine In ListBox1.Items
-            sStrOne = DataLine
-            GetInvoice(sStrOne.ToString)
+            GetInvoice(DataLine.ToString)
 
             If i Mod 5 = 0 Then '發票清單用
                 e.HasMorePages = True
@@ -760,11 +755,8 @@ Public Class Form1
     ''' that fails to convert, including an empty string or a value outside Integer, returns 0.
     ''' </summary>
     Function myGetINT(Str1 As String) As Integer
-        Dim iInt As Integer
-
         Try
-            iInt = Int(Str1)
-            Return iInt
+            Return Int(Str1)
         Catch ex As Exception
             Return 0
         End Try
@@ -1050,9 +1042,7 @@ Public Class Form1
     End Sub
 
     Public Function GetInvoiceSum()
-        Dim isum As Integer
-        isum = iINV20 + iINV21 + iINV30 + iINV31 + iINV23 + iINV33 + iINV60 + iINV61
-        Return isum
+        Return iINV20 + iINV21 + iINV30 + iINV31 + iINV23 + iINV33 + iINV60 + iINV61
     End Function
 
 
@@ -1267,9 +1257,7 @@ Public Class Form1
 
         sLine = sLine + Environment.NewLine
         For Each oneit In ListBox1.Items
-            Dim Str As String
-            Str = oneit.ToString()
-            GetInvoice(Str)
+            GetInvoice(oneit.ToString())
 
             '發票
             sLine = sLine + BAN + " " + Strings.Mid(LOSN & "         ", 1, 9) + " "
