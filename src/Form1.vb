@@ -385,14 +385,14 @@ Public Class Form1
     Private Sub ButtonRead_Click(sender As Object, e As EventArgs) Handles ButtonRead.Click
         Dim FileContent As String
         Dim FieldContent As String
-        Dim sBAN, sLOSN, sAGT_CD, sINVO_YM As String
+        Dim sBAN, sAGT_CD, sINVO_YM, sInvNo As String
         Dim iBAN As Integer
-        Dim sINV20 As String
+        Dim sInvNum As String
         Dim iPrepare As Boolean = False
         Dim LASTLine As String
         Dim irep As Integer
         Dim iBanNmLine As Integer = 0
-        Dim PreLine As String
+        Dim PreBAN As String
 
         TextBoxINVO_YM.Text = ""
         TextBoxAGT_CD.Text = ""
@@ -408,7 +408,7 @@ Public Class Form1
             '讀取檔頭
             FileContent = MODreader.ReadLine
             LASTLine = FileContent & "xx"
-            ' Seeding sBAN from the first line makes that line compare equal to PreLine. So the
+            ' Seeding sBAN from the first line makes that line compare equal to PreBAN. So the
             ' first record goes through the same-company branch, and no empty row is flushed
             ' before any data exists.
             sBAN = Mid(FileContent, 1, 8)
@@ -423,23 +423,22 @@ Public Class Form1
             ' written out when ReadLine returns Nothing.
             Do While FileContent IsNot Nothing
                 If FileContent.Length >= 16 Then
-                    PreLine = sBAN '記錄前一筆統編是多少
+                    PreBAN = sBAN '記錄前一筆統編是多少
                     sBAN = Mid(FileContent, 1, 8)
-                    ' The columns here are the ones WriteLine produces, not what the local names
-                    ' say. sINVO_YM holds the two-digit type code, sAGT_CD the period and sLOSN
-                    ' the agent code. With AGT_CD_SIZE = 10, a line is laid out as: tax ID at 1-8,
-                    ' type at 9-10, quantity at 11-14, period at 15-16, agent code at 17-26, ";"
-                    ' at 27, tax registration number at 28-36, ";" at 37, and the name from 38.
-                    sINVO_YM = Mid(FileContent, 9, 2)
-                    sINV20 = Mid(FileContent, 11, 4)
-                    sAGT_CD = Mid(FileContent, 15, 2)
+                    ' The columns here are the ones WriteLine produces. With AGT_CD_SIZE = 10, a
+                    ' line is laid out as: tax ID at 1-8, type at 9-10, quantity at 11-14, period
+                    ' at 15-16, agent code at 17-26, ";" at 27, tax registration number at 28-36,
+                    ' ";" at 37, and the name from 38.
+                    sInvNo = Mid(FileContent, 9, 2)
+                    sInvNum = Mid(FileContent, 11, 4)
+                    sINVO_YM = Mid(FileContent, 15, 2)
                     ' AGT_CD_SIZE must already match the file being read, because every later
                     ' offset (AGT_CD_SIZE + 18, AGT_CD_SIZE + 28) shifts with it.
-                    sLOSN = Mid(FileContent, 17, AGT_CD_SIZE)
-                    TextBoxINVO_YM.Text = sAGT_CD
-                    TextBoxAGT_CD.Text = sLOSN
+                    sAGT_CD = Mid(FileContent, 17, AGT_CD_SIZE)
+                    TextBoxINVO_YM.Text = sINVO_YM
+                    TextBoxAGT_CD.Text = sAGT_CD
                     '下面要檢查是否是同一家營業人若一樣統計進FieldContent
-                    If StrComp(sBAN, PreLine) = 0 Then
+                    If StrComp(sBAN, PreBAN) = 0 Then
                         iPrepare = True
                         iBAN += 1
                         FieldContent = Format(myGetINT(sBAN), "00000000")
@@ -450,11 +449,11 @@ Public Class Form1
                         End If
                         ' SetiINV assigns rather than adds. If one company has the same type code
                         ' twice in a file, the later quantity replaces the earlier one.
-                        SetiINV(sINVO_YM, sINV20) '將資料儲存於iINV20內以便後續make Sum
+                        SetiINV(sInvNo, sInvNum) '將資料儲存於iINV20內以便後續make Sum
                     Else
                         '若導入1-W29檔案程式會停在這，因為下筆與前筆統編不相同
                         If iPrepare = False Then
-                            FieldContent = Format(myGetINT(PreLine), "00000000")
+                            FieldContent = Format(myGetINT(PreBAN), "00000000")
                             If LASTLine.Length >= 25 Then
                                 FieldContent &= " " & Mid(LASTLine, AGT_CD_SIZE + 18, 9)
                             Else
@@ -484,7 +483,7 @@ Public Class Form1
                         ' next company's slots.
                         InvoiceSum()
                         CleariINNV()
-                        SetiINV(sINVO_YM, sINV20) '將資料儲存於iINV20內以便後續make Sum
+                        SetiINV(sInvNo, sInvNum) '將資料儲存於iINV20內以便後續make Sum
                     End If
                 Else
                     ' Lines shorter than 16 characters are reported with their zero-based line
