@@ -482,7 +482,7 @@ Public Class Form1
                         ' its slots are cleared, and only then does the current line start the
                         ' next company's slots.
                         InvoiceSum()
-                        CleariINNV()
+                        CleariINV()
                         SetiINV(sInvNo, sInvNum) '將資料儲存於iINV20內以便後續make Sum
                     End If
                 Else
@@ -807,7 +807,7 @@ Public Class Form1
         ButtonCreate.Enabled = True
         ListBox1.Items.Clear()
         '清除所有發票數量總計
-        CleariINNV()
+        CleariINV()
         iINV20c = 0
         iINV21c = 0
         iINV30c = 0
@@ -1059,7 +1059,7 @@ Public Class Form1
         TextBoxBAN_NM.Text = ""
     End Sub
 
-    Private Sub CleariINNV()
+    Private Sub CleariINV()
         iINV20 = 0
         iINV21 = 0
         iINV30 = 0
@@ -1071,7 +1071,7 @@ Public Class Form1
     End Sub
 
     Private Sub ClearAlliINV()
-        CleariINNV()
+        CleariINV()
         iINV20c = 0
         iINV21c = 0
         iINV30c = 0
