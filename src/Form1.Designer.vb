@@ -27,7 +27,7 @@ Partial Class Form1
         Me.TextBoxAGT_CD = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.ButtonRead = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
+        Me.ButtonSave = New System.Windows.Forms.Button()
         Me.ButtonIns = New System.Windows.Forms.Button()
         Me.ButtonDel = New System.Windows.Forms.Button()
         Me.ButtonQuery = New System.Windows.Forms.Button()
@@ -72,7 +72,7 @@ Partial Class Form1
         Me.ButtonStamp = New System.Windows.Forms.Button()
         Me.PrintPreviewDialog2 = New System.Windows.Forms.PrintPreviewDialog()
         Me.PrintDocument2 = New System.Drawing.Printing.PrintDocument()
-        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.TextBoxRowIndex = New System.Windows.Forms.TextBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.PrintDocument3 = New System.Drawing.Printing.PrintDocument()
         Me.PrintPreviewDialog3 = New System.Windows.Forms.PrintPreviewDialog()
@@ -122,15 +122,15 @@ Partial Class Form1
         Me.ButtonRead.Text = "匯入"
         Me.ButtonRead.UseVisualStyleBackColor = True
         '
-        'Button3
+        'ButtonSave
         '
-        Me.Button3.Font = New System.Drawing.Font("標楷體", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.Button3.Location = New System.Drawing.Point(183, 23)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(84, 36)
-        Me.Button3.TabIndex = 4
-        Me.Button3.Text = "存檔"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.ButtonSave.Font = New System.Drawing.Font("標楷體", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
+        Me.ButtonSave.Location = New System.Drawing.Point(183, 23)
+        Me.ButtonSave.Name = "ButtonSave"
+        Me.ButtonSave.Size = New System.Drawing.Size(84, 36)
+        Me.ButtonSave.TabIndex = 4
+        Me.ButtonSave.Text = "存檔"
+        Me.ButtonSave.UseVisualStyleBackColor = True
         '
         'ButtonIns
         '
@@ -578,12 +578,12 @@ Partial Class Form1
         'PrintDocument2
         '
         '
-        'TextBox1
+        'TextBoxRowIndex
         '
-        Me.TextBox1.Location = New System.Drawing.Point(12, 701)
-        Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(65, 23)
-        Me.TextBox1.TabIndex = 34
+        Me.TextBoxRowIndex.Location = New System.Drawing.Point(12, 701)
+        Me.TextBoxRowIndex.Name = "TextBoxRowIndex"
+        Me.TextBoxRowIndex.Size = New System.Drawing.Size(65, 23)
+        Me.TextBoxRowIndex.TabIndex = 34
         '
         'Button1
         '
@@ -633,7 +633,7 @@ Partial Class Form1
         Me.ClientSize = New System.Drawing.Size(1047, 729)
         Me.Controls.Add(Me.CheckBox8)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TextBoxRowIndex)
         Me.Controls.Add(Me.ButtonStamp)
         Me.Controls.Add(Me.ButtonExit)
         Me.Controls.Add(Me.PictureBox1)
@@ -659,7 +659,7 @@ Partial Class Form1
         Me.Controls.Add(Me.ButtonQuery)
         Me.Controls.Add(Me.ButtonDel)
         Me.Controls.Add(Me.ButtonIns)
-        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.ButtonSave)
         Me.Controls.Add(Me.ButtonRead)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TextBoxAGT_CD)
@@ -680,7 +680,7 @@ Partial Class Form1
     Friend WithEvents TextBoxAGT_CD As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents ButtonRead As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents ButtonSave As System.Windows.Forms.Button
     Friend WithEvents ButtonIns As System.Windows.Forms.Button
     Friend WithEvents ButtonDel As System.Windows.Forms.Button
     Friend WithEvents ButtonQuery As System.Windows.Forms.Button
@@ -725,7 +725,7 @@ Partial Class Form1
     Friend WithEvents ButtonStamp As Button
     Friend WithEvents PrintPreviewDialog2 As PrintPreviewDialog
     Friend WithEvents PrintDocument2 As Drawing.Printing.PrintDocument
-    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents TextBoxRowIndex As TextBox
     Friend WithEvents Button1 As Button
     Friend WithEvents PrintDocument3 As Drawing.Printing.PrintDocument
     Friend WithEvents PrintPreviewDialog3 As PrintPreviewDialog

@@ -138,8 +138,8 @@ Public Class Form1
             GetNowTextBoxiInv()
             ix = ListBox1.FindString(s1)
             If ix >= 0 Then
-                ' myEDIT reads this index back from TextBox1 to know which row to remove.
-                TextBox1.Text = ix.ToString
+                ' myEDIT reads this index back from TextBoxRowIndex to know which row to remove.
+                TextBoxRowIndex.Text = ix.ToString
                 Dim Sel As MsgBoxResult
 
                 Sel = MsgBox("是否確定修改此筆資料?", MsgBoxStyle.OkCancel)
@@ -175,7 +175,7 @@ Public Class Form1
                 End If
             End If
         End If
-        TextBox1.Text = ListBox1.SelectedIndex.ToString
+        TextBoxRowIndex.Text = ListBox1.SelectedIndex.ToString
     End Sub
 
     Private Sub TextBoxBAN_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBoxBAN.KeyPress
@@ -554,7 +554,7 @@ Public Class Form1
         TextBoxInv61.Text = iINV61.ToString
         TextBoxBAN_NM.Text = BAN_NM
         TextBoxLOSN.Focus()
-        TextBox1.Text = ListBox1.SelectedIndex.ToString
+        TextBoxRowIndex.Text = ListBox1.SelectedIndex.ToString
         TextBoxBAN.Enabled = True
         TextBoxBAN.Focus()
     End Sub
@@ -873,7 +873,7 @@ Public Class Form1
         TextBoxInv21.Text = myGetINT(TextBoxInv21.Text)
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+    Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
         '產生Text檔案
         Dim i As Integer
 
@@ -1122,10 +1122,10 @@ Public Class Form1
             LineStr &= Strings.Right("     " + iINV61.ToString, 5)
             LineStr &= " " + TextBoxBAN_NM.Text
 
-            ' TextBox1 holds the index of the matching row, set by TextBoxBAN_NM_KeyPress just
-            ' before this call. The edited row is removed there and appended at the end, so its
-            ' position in the list changes.
-            ListBox1.Items.RemoveAt(myGetINT(TextBox1.Text))
+            ' TextBoxRowIndex holds the index of the matching row, set by TextBoxBAN_NM_KeyPress
+            ' just before this call. The edited row is removed there and appended at the end, so
+            ' its position in the list changes.
+            ListBox1.Items.RemoveAt(myGetINT(TextBoxRowIndex.Text))
             ListBox1.Items.Add(LineStr)
             ' Totals are recomputed from every row instead of adjusted, so the old values of the
             ' edited row drop out.

@@ -159,7 +159,7 @@ Public Class JobTests
     Public Sub SaveWritesALinePerNonzeroQuantity()
         Using form = Ready(True)
             Dim path = TempFile()
-            Dim save = Sub() form.Button3.PerformClick()
+            Dim save = Sub() form.ButtonSave.PerformClick()
             Assert.Equal({"請輸入資料"}, Run(save))
             WithTwoRows(form)
             Assert.Equal({"輸出：產生Text檔案，共2 筆"}, Run(save, Fill(path, "Save")))
@@ -185,7 +185,7 @@ Public Class JobTests
             Assert.False(form.CheckBox8.Enabled)
 
             Dim again = TempFile()
-            Run(Sub() form.Button3.PerformClick(), Fill(again, "Save"), Press("OK"))
+            Run(Sub() form.ButtonSave.PerformClick(), Fill(again, "Save"), Press("OK"))
             Assert.Equal(IO.File.ReadAllLines(path), IO.File.ReadAllLines(again))
 
             IO.File.AppendAllText(path, "too short" & vbCrLf)

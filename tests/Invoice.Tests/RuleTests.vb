@@ -9,7 +9,7 @@ Public Class RuleTests
             Dim path = TempFile()
             AddRow(form, "12345678", "111111111", {1, 2, 3, 4, 5, 6, 7, 8}, "ACME")
             Dim row = form.ListBox1.Items(0)
-            Run(Sub() form.Button3.PerformClick(), Fill(path, "Save"), Press("OK"))
+            Run(Sub() form.ButtonSave.PerformClick(), Fill(path, "Save"), Press("OK"))
             Assert.Equal({"2000010", "2100020", "1000030", "1100040", "4000050", "3000060", "6000070", "6100080"},
                          IO.File.ReadAllLines(path).Select(Function(line) line.Substring(8, 7)))
             Assert.Empty(Run(Sub() form.ButtonRead.PerformClick(), Fill(path, "Open")))
@@ -24,7 +24,7 @@ Public Class RuleTests
             IO.File.WriteAllLines(path, {"1357913510000908AB12345678;246802468;WIDE AGENT CO"})
             Run(Sub() form.ButtonRead.PerformClick(), Fill(path, "Open"))
             Assert.Equal({"13579135 246802468    0    0    9    0    0    0    0    0 WIDE AGENT CO"}, form.ListBox1.Items.Cast(Of String))
-            Run(Sub() form.Button3.PerformClick(), Fill(again, "Save"), Press("OK"))
+            Run(Sub() form.ButtonSave.PerformClick(), Fill(again, "Save"), Press("OK"))
             Assert.Equal(IO.File.ReadAllLines(path), IO.File.ReadAllLines(again))
         End Using
     End Sub
