@@ -386,7 +386,6 @@ Public Class Form1
         Dim FileContent As String
         Dim FieldContent As String
         Dim sBAN, sAGT_CD, sINVO_YM, sInvNo As String
-        Dim iBAN As Integer
         Dim sInvNum As String
         Dim iPrepare As Boolean = False
         Dim LASTLine As String
@@ -415,7 +414,6 @@ Public Class Form1
             FieldContent = ""
             ClearAlliINV()
             irep = 0
-            iBAN = 0
             ListBox1.Items.Clear()
             ' Each pass handles one file line. Consecutive lines with the same tax ID are merged
             ' into one list row, each line filling one invoice-type slot. When the tax ID changes,
@@ -440,7 +438,6 @@ Public Class Form1
                     '下面要檢查是否是同一家營業人若一樣統計進FieldContent
                     If StrComp(sBAN, PreBAN) = 0 Then
                         iPrepare = True
-                        iBAN += 1
                         FieldContent = Format(myGetINT(sBAN), "00000000")
                         If FileContent.Length >= 25 Then
                             FieldContent &= (" " + Mid(FileContent, AGT_CD_SIZE + 18, 9))
